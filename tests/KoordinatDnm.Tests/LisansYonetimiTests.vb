@@ -1,5 +1,3 @@
-Imports Microsoft.Win32
-
 ' Mono keeps HKEY_CURRENT_USER under $HOME/.mono/registry: the README's test command gives the
 ' run a HOME of its own, and each test here starts from an empty key.
 Public Class LisansYonetimiTests
