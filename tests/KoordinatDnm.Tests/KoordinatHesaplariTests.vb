@@ -46,7 +46,7 @@ Public Class KoordinatHesaplariTests
     End Sub
 
     <Fact>
-    Public Sub CografiGirdiOldugu_GibiGecer()
+    Public Sub CografiGirdiOlduguGibiGecer()
         Dim geo As CoordsGeo = KaynaktanWGS84eCevir(32.5, 39.9, "COĞRAFİ", "ED50", 0)
         Assert.Equal(39.9, geo.Lat)
         Assert.Equal(32.5, geo.Lon)
