@@ -327,13 +327,13 @@ Public Module KoordinatHesaplari
     ''' <summary>
     ''' UTM yönünü kullanarak UTM'den CoğrafiKoordinat'a dönüşüm
     ''' </summary>
-    Public Function UTMToLatLon(ByVal Easting_with_Ofset As Double, ByVal Northing As Double, ByVal DOM As Double, ByVal Elip As Elipsoid, ByVal k0 As Double) As CoordsGeo
+    Public Function UTMToLatLon(ByVal Easting_with_Ofset As Double, ByVal Northing As Double, ByVal DOM As Double, ByVal Elip As Elipsoid, ByVal k0 As Double, Optional ByVal GuneyYarimKure As Boolean = False) As CoordsGeo
         ' The input easting must include the 500,000 m false easting.
         Dim Easting As Double = Easting_with_Ofset - 500000 ' False easting kaldırıldı (UTM için 500.000)
         Dim N As Double = Northing
-        ' A northing of 10,000,000 m or more is treated as carrying the southern offset and
-        ' reduced by it.
-        If N >= 10000000 Then N -= 10000000
+        ' A southern-hemisphere northing carries the 10,000,000 m offset that LatLonToUTM adds,
+        ' and is reduced by it.
+        If GuneyYarimKure Then N -= 10000000
 
         Dim A As Double = Elip.A
         Dim E_Kare As Double = Elip.E_Kare
@@ -411,6 +411,9 @@ Public Module KoordinatHesaplari
         Dim TmpMin As Double = (d - IntDeg) * 60
         Dim IntMin As Integer = Math.Floor(TmpMin)
         Dim TmpSec As Double = (TmpMin - IntMin) * 60
+        ' Seconds that round up to 60 carry into the minutes, and 60 minutes into the degrees.
+        If Math.Round(TmpSec, 2) >= 60 Then TmpSec = 0 : IntMin += 1
+        If IntMin >= 60 Then IntMin -= 60 : IntDeg += 1
 
         ' Seconds are rounded to 2 decimals: 39.123456° → 39° 7′ 24.44″.
         Return New CoordsDMS(IntDeg, IntMin, Math.Round(TmpSec, 2))

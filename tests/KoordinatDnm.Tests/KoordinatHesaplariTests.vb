@@ -37,6 +37,14 @@ Public Class KoordinatHesaplariTests
     End Sub
 
     <Fact>
+    Public Sub GuneyYarimKureNoktasiGeriDoner()
+        Dim utm As CoordsUTM = LatLonToUTM(-30, 34, 33, GRS80, 0.9996)
+        Dim geo As CoordsGeo = UTMToLatLon(utm.Y + 500000, utm.X, 33, GRS80, 0.9996, True)
+        Assert.Equal(-30.0, geo.Lat, 6)
+        Assert.Equal(34.0, geo.Lon, 6)
+    End Sub
+
+    <Fact>
     Public Sub OrtaMeridyendekiNoktaYayUzunluguVerir()
         Dim utm As CoordsUTM = WGS84tenHedefeCevir(39, 33, "UTM 6°", "ITRF96", 33)
         Assert.Equal(500000.0, utm.Y)
