@@ -233,11 +233,11 @@ Public Module KoordinatHesaplari
         Dim WGS84_XYZ_Kaynak As CoordsXYZ = LatLonToXYZ(Lat, Lon, h, GRS80)
 
         ' 2. ED50 parametreleri (Kullanıcı arayüzünden alınmayacak, sabit kullanılacak)
-        Dim drx As Double = 0.0 * RHO_RAD
         ' The rotations and scale are all zero, so only the DX/DY/DZ shift moves the point.
-        Dim dry As Double = 0.0 * RHO_RAD
-        Dim drz As Double = 0.0 * RHO_RAD
-        Dim s As Double = 0.0 * 1.0E-6
+        Dim drx As Double = RX_WGS_ED50 * RHO_RAD
+        Dim dry As Double = RY_WGS_ED50 * RHO_RAD
+        Dim drz As Double = RZ_WGS_ED50 * RHO_RAD
+        Dim s As Double = S_WGS_ED50 * 1.0E-6
 
         ' 3. XYZ dönüşümü (WGS84 -> ED50 için pozitif parametreler kullanılır)
         Dim ED50_XYZ_Hedef As CoordsXYZ = HelmertTransform(WGS84_XYZ_Kaynak.X, WGS84_XYZ_Kaynak.Y, WGS84_XYZ_Kaynak.Z,
@@ -245,9 +245,7 @@ Public Module KoordinatHesaplari
                                                           drx, dry, drz, s)
 
         ' 4. XYZ'den enlem-boylam'a çevirme (ED50 elipsoidi kullanılır)
-        Dim Hedef As CoordsGeo = XYZToLatLon(ED50_XYZ_Hedef.X, ED50_XYZ_Hedef.Y, ED50_XYZ_Hedef.Z, ED50)
-
-        Return Hedef
+        Return XYZToLatLon(ED50_XYZ_Hedef.X, ED50_XYZ_Hedef.Y, ED50_XYZ_Hedef.Z, ED50)
     End Function
 
     ''' <summary>
@@ -259,21 +257,19 @@ Public Module KoordinatHesaplari
         Dim ED50_XYZ_Kaynak As CoordsXYZ = LatLonToXYZ(Lat, Lon, h, ED50)
 
         ' 2. ED50 parametreleri (Kullanıcı arayüzünden alınmayacak, sabit kullanılacak)
-        Dim drx As Double = -0.0 * RHO_RAD
-        ' The shift passed below is −87, −98, −121, the exact negation of the WGS84 → ED50
-        ' constants, so the two functions undo each other's translation.
-        Dim dry As Double = -0.0 * RHO_RAD
-        Dim drz As Double = -0.0 * RHO_RAD
-        Dim s As Double = -0.0 * 1.0E-6
+        ' These are the WGS84 → ED50 constants negated, so the two functions undo each other's
+        ' translation.
+        Dim drx As Double = -RX_WGS_ED50 * RHO_RAD
+        Dim dry As Double = -RY_WGS_ED50 * RHO_RAD
+        Dim drz As Double = -RZ_WGS_ED50 * RHO_RAD
+        Dim s As Double = -S_WGS_ED50 * 1.0E-6
 
         ' 3. XYZ dönüşümü (ED50 -> WGS84 için negatif parametreler kullanılır)
         Dim WGS84_XYZ_Hedef As CoordsXYZ = HelmertTransform(ED50_XYZ_Kaynak.X, ED50_XYZ_Kaynak.Y, ED50_XYZ_Kaynak.Z,
-                                                            -87, -98, -121, drx, dry, drz, s)
+                                                            -DX_WGS_ED50, -DY_WGS_ED50, -DZ_WGS_ED50, drx, dry, drz, s)
 
         ' 4. XYZ'den enlem-boylam'a çevirme (WGS84/ITRF96 elipsoidi kullanılır)
-        Dim Hedef As CoordsGeo = XYZToLatLon(WGS84_XYZ_Hedef.X, WGS84_XYZ_Hedef.Y, WGS84_XYZ_Hedef.Z, GRS80)
-
-        Return Hedef
+        Return XYZToLatLon(WGS84_XYZ_Hedef.X, WGS84_XYZ_Hedef.Y, WGS84_XYZ_Hedef.Z, GRS80)
     End Function
 
 #End Region
@@ -330,17 +326,16 @@ Public Module KoordinatHesaplari
     Public Function UTMToLatLon(ByVal Easting_with_Ofset As Double, ByVal Northing As Double, ByVal DOM As Double, ByVal Elip As Elipsoid, ByVal k0 As Double, Optional ByVal GuneyYarimKure As Boolean = False) As CoordsGeo
         ' The input easting must include the 500,000 m false easting.
         Dim Easting As Double = Easting_with_Ofset - 500000 ' False easting kaldırıldı (UTM için 500.000)
-        Dim N As Double = Northing
         ' A southern-hemisphere northing carries the 10,000,000 m offset that LatLonToUTM adds,
         ' and is reduced by it.
-        If GuneyYarimKure Then N -= 10000000
+        If GuneyYarimKure Then Northing -= 10000000
 
         Dim A As Double = Elip.A
         Dim E_Kare As Double = Elip.E_Kare
         Dim E_Dort As Double = E_Kare * E_Kare
         Dim E_Alti As Double = E_Kare * E_Kare * E_Kare
 
-        Dim M As Double = N / k0
+        Dim M As Double = Northing / k0
         Dim M1 As Double = 1 - E_Kare / 4 - 3 * E_Dort / 64 - 5 * E_Alti / 256
 
         Dim AA As Double = M / (A * M1)
@@ -370,17 +365,13 @@ Public Module KoordinatHesaplari
         Dim A1 As Double = (61 + 90 * T_Kare + 298 * Ç_Kare + 45 * T_Kare ^ 2 - 252 * Ç1 - 3 * Ç_Kare ^ 2) * D ^ 6 / 720
         Dim LatRad As Double = mı - (Buyuk_N1 * TAN_mı / Buyuk_M1) * (Dört - Elli + A1)
 
-        Dim Uc As Double
-        Uc = D ^ 3 / 6 * (1 + 2 * T_Kare + Ç_Kare)
+        Dim Uc As Double = D ^ 3 / 6 * (1 + 2 * T_Kare + Ç_Kare)
         Dim B1 As Double = (5 - 2 * Ç_Kare + 28 * T_Kare - 3 * Ç_Kare ^ 2 + 8 * Ç1 + 24 * T_Kare ^ 2)
         Dim B As Double = D ^ 5 / 120 * B1
         Dim LonRad As Double = (DOM * RHO_RAD) + ((D - Uc + B) / COS_mı)
 
-        Dim Lat As Double = LatRad * RHO_DEG
-        Dim Lon As Double = LonRad * RHO_DEG
-
         ' h değeri sıfır olarak kabul ediliyor
-        Return New CoordsGeo(Lat, Lon, 0)
+        Return New CoordsGeo(LatRad * RHO_DEG, LonRad * RHO_DEG, 0)
     End Function
 
     ''' <summary>
