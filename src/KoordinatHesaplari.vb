@@ -99,7 +99,7 @@ Public Module KoordinatHesaplari
     Public ReadOnly ED50 As New Elipsoid(6378388.0, 1.0 / 297.0)
 #End Region
 
-#Region "Home Koordinat Çevirme Fonksiyonları"
+#Region "Ana Koordinat Çevirme Fonksiyonları"
 
     ''' <summary>
     ''' Returns geographic WGS84 coordinates with h always 0. Any datum other than ITRF96 or
@@ -186,16 +186,16 @@ Public Module KoordinatHesaplari
 
         Dim LatRad, N, h As Double
         Dim OldLat As Double = 0
-        Dim OldNum As Integer = 0
-        Dim Diff As Double = 1E-12
+        Dim IterasyonSayisi As Integer = 0
+        Dim Tolerans As Double = 1E-12
         LatRad = Math.Atan((Z + E_Us_Kare * B * (Math.Sin(Beta) ^ 3)) / (p - E_Kare * A * (Math.Cos(Beta) ^ 3)))
         ' The loop stops once latitude changes by less than 1e-12 rad, or after 100 passes, so
         ' it always returns.
-        Do While Math.Abs(LatRad - OldLat) > Diff AndAlso OldNum < 100
+        Do While Math.Abs(LatRad - OldLat) > Tolerans AndAlso IterasyonSayisi < 100
             OldLat = LatRad
             N = A / Math.Sqrt(1.0 - E_Kare * Math.Sin(OldLat) * Math.Sin(OldLat))
             LatRad = Math.Atan((Z + N * E_Kare * Math.Sin(OldLat)) / p)
-            OldNum = OldNum + 1
+            IterasyonSayisi = IterasyonSayisi + 1
         Loop
 
         N = A / Math.Sqrt(1.0 - E_Kare * Math.Sin(LatRad) * Math.Sin(LatRad))
@@ -290,14 +290,14 @@ Public Module KoordinatHesaplari
         Dim E_Dort As Double = E_Kare * E_Kare
         Dim E_Alti As Double = E_Kare * E_Kare * E_Kare
 
-        Dim N_Us_Kare As Double = Elip.E_Us_Kare
+        Dim E_Us_Kare As Double = Elip.E_Us_Kare
         Dim Sin_LatRad As Double = Math.Sin(LatRad)
         Dim Cos_LatRad As Double = Math.Cos(LatRad)
         Dim Tan_LatRad As Double = Math.Tan(LatRad)
 
         Dim N As Double = A / Math.Sqrt(1.0 - E_Kare * (Sin_LatRad * Sin_LatRad))
         Dim T_Kare As Double = Tan_LatRad * Tan_LatRad
-        Dim Ç_Kare As Double = N_Us_Kare * (Cos_LatRad * Cos_LatRad)
+        Dim Ç_Kare As Double = E_Us_Kare * (Cos_LatRad * Cos_LatRad)
         ' A_Tilda is cos φ times the longitude difference in radians. At φ = 39°, 3° from the
         ' central meridian: 0.7771 × 0.05236 ≈ 0.0407.
         Dim A_Tilda As Double = Cos_LatRad * (LonRad - DOMRad)
@@ -311,8 +311,8 @@ Public Module KoordinatHesaplari
 
         Dim M As Double = A * (M1 * LatRad - M2 * Math.Sin(2 * LatRad) + M3 * Math.Sin(4 * LatRad) - M4 * Math.Sin(6 * LatRad))
 
-        Dim Northing As Double = k0 * (M + N * Tan_LatRad * (A_Tilda ^ 2 / 2 + (5 - T_Kare + 9 * Ç_Kare + 4 * Ç_Kare ^ 2) * A_Tilda ^ 4 / 24 + (61 - 58 * T_Kare + T_Kare ^ 2 + 600 * Ç_Kare - 330 * N_Us_Kare) * A_Tilda ^ 6 / 720))
-        Dim Easting As Double = k0 * N * (A_Tilda + (1 - T_Kare + Ç_Kare) * A_Tilda ^ 3 / 6 + (5 - 18 * T_Kare + T_Kare ^ 2 + 72 * Ç_Kare - 58 * N_Us_Kare) * A_Tilda ^ 5 / 120)
+        Dim Northing As Double = k0 * (M + N * Tan_LatRad * (A_Tilda ^ 2 / 2 + (5 - T_Kare + 9 * Ç_Kare + 4 * Ç_Kare ^ 2) * A_Tilda ^ 4 / 24 + (61 - 58 * T_Kare + T_Kare ^ 2 + 600 * Ç_Kare - 330 * E_Us_Kare) * A_Tilda ^ 6 / 720))
+        Dim Easting As Double = k0 * N * (A_Tilda + (1 - T_Kare + Ç_Kare) * A_Tilda ^ 3 / 6 + (5 - 18 * T_Kare + T_Kare ^ 2 + 72 * Ç_Kare - 58 * E_Us_Kare) * A_Tilda ^ 5 / 120)
 
         ' Southern latitudes get a 10,000,000 m offset so northing stays positive.
         If Lat < 0 Then Northing = Northing + 10000000
@@ -338,7 +338,7 @@ Public Module KoordinatHesaplari
         Dim M As Double = Northing / k0
         Dim M1 As Double = 1 - E_Kare / 4 - 3 * E_Dort / 64 - 5 * E_Alti / 256
 
-        Dim AA As Double = M / (A * M1)
+        Dim Mu As Double = M / (A * M1)
         ' E1 feeds the footpoint latitude series. The constants below are 27/32, 21/16, 55/32,
         ' 151/96 and 1097/512.
         Dim E1 As Double = (1 - Math.Sqrt(1 - E_Kare)) / (1 + Math.Sqrt(1 - E_Kare))
@@ -347,28 +347,27 @@ Public Module KoordinatHesaplari
         Dim K3 As Double = 1.5729166666666667 * E1 ^ 3
         Dim K4 As Double = 2.142578125 * E1 ^ 4
 
-        ' mı is the footpoint latitude, the latitude whose meridian arc equals northing / k0.
-        Dim mı As Double = AA + K1 * Math.Sin(2 * AA) + K2 * Math.Sin(4 * AA) + K3 * Math.Sin(6 * AA) + K4 * Math.Sin(8 * AA)
+        ' Fi1 is the footpoint latitude, the latitude whose meridian arc equals northing / k0.
+        Dim Fi1 As Double = Mu + K1 * Math.Sin(2 * Mu) + K2 * Math.Sin(4 * Mu) + K3 * Math.Sin(6 * Mu) + K4 * Math.Sin(8 * Mu)
 
-        Dim SIN_mı As Double = Math.Sin(mı)
-        Dim COS_mı As Double = Math.Cos(mı)
-        Dim TAN_mı As Double = Math.Tan(mı)
-        Dim Buyuk_N1 As Double = A / Math.Sqrt(1.0 - E_Kare * SIN_mı * SIN_mı)
-        Dim Buyuk_M1 As Double = A * (1 - E_Kare) / ((1.0 - E_Kare * SIN_mı * SIN_mı) ^ (3.0 / 2.0))
-        ' Ç1 is the second eccentricity squared, the same value as Elip.E_Us_Kare.
-        Dim Ç1 As Double = E_Kare / (1.0 - E_Kare)
-        Dim T_Kare As Double = TAN_mı * TAN_mı
-        Dim Ç_Kare As Double = Ç1 * COS_mı * COS_mı
+        Dim SIN_Fi1 As Double = Math.Sin(Fi1)
+        Dim COS_Fi1 As Double = Math.Cos(Fi1)
+        Dim TAN_Fi1 As Double = Math.Tan(Fi1)
+        Dim Buyuk_N1 As Double = A / Math.Sqrt(1.0 - E_Kare * SIN_Fi1 * SIN_Fi1)
+        Dim Buyuk_M1 As Double = A * (1 - E_Kare) / ((1.0 - E_Kare * SIN_Fi1 * SIN_Fi1) ^ (3.0 / 2.0))
+        Dim E_Us_Kare As Double = Elip.E_Us_Kare
+        Dim T_Kare As Double = TAN_Fi1 * TAN_Fi1
+        Dim Ç_Kare As Double = E_Us_Kare * COS_Fi1 * COS_Fi1
         Dim D As Double = Easting / (Buyuk_N1 * k0)
-        Dim Dört As Double = D * D / 2
-        Dim Elli As Double = (5 + 3 * T_Kare + 10 * Ç_Kare - 4 * Ç_Kare ^ 2 - 9 * Ç1) * D ^ 4 / 24
-        Dim A1 As Double = (61 + 90 * T_Kare + 298 * Ç_Kare + 45 * T_Kare ^ 2 - 252 * Ç1 - 3 * Ç_Kare ^ 2) * D ^ 6 / 720
-        Dim LatRad As Double = mı - (Buyuk_N1 * TAN_mı / Buyuk_M1) * (Dört - Elli + A1)
+        Dim D2_Terim As Double = D * D / 2
+        Dim D4_Terim As Double = (5 + 3 * T_Kare + 10 * Ç_Kare - 4 * Ç_Kare ^ 2 - 9 * E_Us_Kare) * D ^ 4 / 24
+        Dim D6_Terim As Double = (61 + 90 * T_Kare + 298 * Ç_Kare + 45 * T_Kare ^ 2 - 252 * E_Us_Kare - 3 * Ç_Kare ^ 2) * D ^ 6 / 720
+        Dim LatRad As Double = Fi1 - (Buyuk_N1 * TAN_Fi1 / Buyuk_M1) * (D2_Terim - D4_Terim + D6_Terim)
 
-        Dim Uc As Double = D ^ 3 / 6 * (1 + 2 * T_Kare + Ç_Kare)
-        Dim B1 As Double = (5 - 2 * Ç_Kare + 28 * T_Kare - 3 * Ç_Kare ^ 2 + 8 * Ç1 + 24 * T_Kare ^ 2)
-        Dim B As Double = D ^ 5 / 120 * B1
-        Dim LonRad As Double = (DOM * RHO_RAD) + ((D - Uc + B) / COS_mı)
+        Dim D3_Terim As Double = D ^ 3 / 6 * (1 + 2 * T_Kare + Ç_Kare)
+        Dim D5_Katsayi As Double = (5 - 2 * Ç_Kare + 28 * T_Kare - 3 * Ç_Kare ^ 2 + 8 * E_Us_Kare + 24 * T_Kare ^ 2)
+        Dim D5_Terim As Double = D ^ 5 / 120 * D5_Katsayi
+        Dim LonRad As Double = (DOM * RHO_RAD) + ((D - D3_Terim + D5_Terim) / COS_Fi1)
 
         ' h değeri sıfır olarak kabul ediliyor
         Return New CoordsGeo(LatRad * RHO_DEG, LonRad * RHO_DEG, 0)
@@ -392,7 +391,7 @@ Public Module KoordinatHesaplari
     End Function
 
 #End Region
-#Region "Birim/Yönbirim Kopya Fonksiyonları"
+#Region "Birim Dönüşüm Fonksiyonları"
 
     ' Birim Dönüşümü
     Public Function DegreeToDMS(ByVal d As Double) As CoordsDMS
