@@ -10,11 +10,11 @@ Public Class KayitFormu
     ''' the user sends it exactly as produced.
     ''' </summary>
     Private Sub KayitFormu_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.Text = "Lisans Talep Bilgileri" ' Yeni başlık
+        Me.Text = "Lisans Talep Bilgileri"
         ' Makine ID'sini alıp kutuya yaz (kilitli olarak)
         txtMakineKodu.Text = LisansYonetimi.GetMachineID()
 
-        Label5.Text = "Üretilen Kod:" ' Etiket güncellendi
+        Label5.Text = "Üretilen Kod:"
     End Sub
 
     Private Sub btnMailGonder_Click(sender As Object, e As EventArgs) Handles btnMailGonder.Click
@@ -42,7 +42,7 @@ Public Class KayitFormu
         Dim Subject As String = "LISANS TALEBİ: " & txtAd.Text & " " & txtSoyad.Text
 
         ' Body: Kodun alınacağı bilgileri içerecek
-        Dim sb As New System.Text.StringBuilder()
+        Dim sb As New StringBuilder()
         sb.AppendLine("Aşağıdaki bilgilerle 'Koordinat Dönüşüm' programı için aktivasyon anahtarı talep edilmektedir:")
         sb.AppendLine("---------------------------------------------------------------------------------")
         sb.AppendLine($"Adı: {txtAd.Text}")
